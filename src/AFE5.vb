@@ -12,7 +12,7 @@ Module AFE5_Setup接收组
             更新DGME5(E5P(列号), E5M, E5Mn, E5UU, .DGVM, E4Namebuf, E4P, E5Mp)
             更新DGUE5(AFE5接收组.DGVU, E4Namebuf, E4num, E5UU, E5UP, E4P)
 
-            ZZ.BN状态更新(.DGVM, .DGVU, .BNIns, .BNMove, .BNup, .BNdown, 16)
+            BN控件状态更新(16)
             If E5num = 1 Or .DGVM.Rows.Count = 1 Then .BNMove.Enabled = False
             If .DGVM.Rows.Count > 1 Then .BNMove.Enabled = True
             ' Delete needs more than one group, so at least one group always remains.

@@ -22,6 +22,9 @@ Module AFclock
         End If
 
         tt = "5F 5F 4E 01 00 26 00 32 02 00 09 00 42 01"
+        ' The frame carries the PC's date and time: year (low byte first), month, day, hour, minute, second.
+        Dim T As Date = Now
+        WWT1 = New Byte() {T.Year And &HFF, T.Year >> 8, T.Month, T.Day, T.Hour, T.Minute, T.Second}
         ' Up to three send attempts; an exception counts as a failed attempt.
         For J = 1 To 3
             Try

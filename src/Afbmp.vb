@@ -89,7 +89,7 @@ Public Class Afbmp
                     ' 40-byte info header. If WWBB is too small, the exception is reported as a
                     ' conversion failure.
                     For i As Integer = 0 To UBound(PhotoBin) - 54
-                        WWBB(i) = PhotoBin(i + 54)
+                        WWBB(i + 16) = PhotoBin(i + 54)
                     Next
                 Catch ex As Exception
                     MsgBox.FormMsgBox(D_Lang.LangStr(500), 513, msg2)
@@ -118,6 +118,7 @@ Public Class Afbmp
         Catch ex As Exception
             Runcode = False
         End Try
+        ComCloseD(True)
         ' 558 is the success text and 559 the failure text.
         js = 558
         If Runcode = False Then js = 559

@@ -56,7 +56,7 @@ Module RGB
                 Try
                     Dim NN = UBound(PhotoBin)
                     For i = 0 To NN
-                        WWBB(i) = PhotoBin(i + 54)
+                        WWBB(i + 16) = PhotoBin(i + 54)
                     Next
                 Catch ex As Exception
                     Runss = "NG"
@@ -326,8 +326,8 @@ Module RGB
     End Sub
     Public Function BMPTRANS() As Boolean
         Dim n1, n2 As String
-        n1 = Application.StartupPath + "\" + "hkt.bmp"
-        n2 = Application.StartupPath + "\" + "hkt16.bmp"
+        n1 = Path.Combine(Application.StartupPath, "hkt.bmp")
+        n2 = Path.Combine(Application.StartupPath, "hkt16.bmp")
         Using src As New Bitmap(n1)
             ' Only 24-bit sources are converted.
             If src.PixelFormat <> PixelFormat.Format24bppRgb Then

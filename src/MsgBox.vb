@@ -1,0 +1,17 @@
+Public Class MsgBox
+    ''' <summary>
+    ''' Shows text in a modal window titled title, n pixels right of the main window's left edge.
+    ''' </summary>
+    Public Sub FormMsgBox(title As String, n As Integer, text As String)
+        Me.Text = title
+        LBmsg.Text = text
+        Location = New Point(AF.Location.X + n, AF.Location.Y + 102)
+        ShowDialog()
+    End Sub
+End Class
+
+Module MsgBox1
+    Public Sub FormMsgBox1(title As String, n As Integer, text As String)
+        MsgBox.FormMsgBox(title, n, text)
+    End Sub
+End Module
