@@ -18,8 +18,8 @@ Public Class AF
         AF写频.Show()
     End Sub
     Private Sub MNE5_Click(sender As Object, e As EventArgs) Handles MNE5.Click
-        AFE5setup(True, E5DGV + 1)
         AFE5接收组.Show()
+        AFE5setup(True, E5DGV + 1)
     End Sub
     Private Sub MN6_Click(sender As Object, e As EventArgs) Handles MN6.Click
         AF6CHDsetup(DGV1RI)

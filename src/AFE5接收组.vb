@@ -1,11 +1,11 @@
 Public Class AFE5接收组
     Private Sub DGV_SelectionChanged(sender As Object, e As EventArgs) Handles DGV.SelectionChanged
-        If Forminit Or DGV.CurrentRow Is Nothing Then Exit Sub
+        If Forminit Or Not Visible Or DGV.CurrentRow Is Nothing Then Exit Sub
         E5DGV = DGV.CurrentRow.Index
         AFE5setup(False, E5DGV + 1)
     End Sub
     Private Sub DGVM_SelectionChanged(sender As Object, e As EventArgs) Handles DGVM.SelectionChanged
-        If Forminit Or DGVM.CurrentRow Is Nothing Then Exit Sub
+        If Forminit Or Not Visible Or DGVM.CurrentRow Is Nothing Then Exit Sub
         BNupdownSet()
     End Sub
 

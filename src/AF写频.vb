@@ -1,6 +1,7 @@
 Public Class AF写频
     Private Sub UP本机ID数字_ValueChanged(sender As Object, e As EventArgs) Handles UP本机ID数字.ValueChanged
-        If Forminit Then Exit Sub
+        ' The value set while the window is made, before it is shown, is not the user's.
+        If Forminit Or Not Visible Then Exit Sub
         本机IDset1(UP本机ID数字.Value)
     End Sub
 End Class

@@ -34,11 +34,12 @@ Module Form初始化
             E4TY(k) = If(k = 4, 0, 1)
         Next
         E5num = 3
-        For k = 1 To 33
+        E5DGV = 0
+        For k = 1 To 32
             E5P(k) = If(k <= 3, k, -1)
+            E5z(k) = If(k <= 3, 1, 0)
         Next
         For k = 1 To 3
-            E5z(k) = 1
             E5Namebuf(k) = "RxGroup" + CStr(k)
             E5M(k, 0) = If(k = 2, 2, 1)
             E5Mn(k) = 1
