@@ -13,11 +13,7 @@ Module ZZ
         Return b.ToString("X2")
     End Function
     Public Function Array_string(buffer() As Byte, start As Integer, n As Integer) As String
-        Dim TT As String = ""
-        For m = start To start + n - 1
-            TT += HEXss(buffer(m)) + " "
-        Next
-        Return TT.Trim
+        Return BitConverter.ToString(buffer, start, n).Replace("-", " ")
     End Function
     ''' <summary>
     ''' The 4-byte value at index, low byte first.

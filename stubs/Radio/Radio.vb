@@ -27,11 +27,7 @@ Module Radio
             S.Write(f, 0, 12) : S.Flush()
             Say(String.Format("frame {0:X2} {1:X2}", f(10), f(11)))
             If f(10) = 9 AndAlso f(11) = 0 AndAlso f.Length > 20 Then
-                Try
-                    Say("clock " & New DateTime(f(14) + f(15) * 256, f(16), f(17), f(18), f(19), f(20)).ToString("yyyy-MM-dd HH:mm:ss"))
-                Catch
-                    Say("clock invalid")
-                End Try
+                Say("clock " & New DateTime(f(14) + f(15) * 256, f(16), f(17), f(18), f(19), f(20)).ToString("yyyy-MM-dd HH:mm:ss"))
             ElseIf f(10) = 4 AndAlso f(11) = 1 AndAlso f.Length >= 32788 Then
                 Dim p = Path.Combine(args(1), "picture.bin")
                 Using o = File.Create(p) : o.Write(f, 16, 32768) : End Using
