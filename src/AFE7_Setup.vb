@@ -113,7 +113,7 @@ Module AFE7_Setup
                 Return True
             Catch ex As Exception
             End Try
-            If .DGV.Rows.Count = 1 Then .BNDel.Enabled = False Else .BNDel.Enabled = False
+            If .DGV.Rows.Count = 1 Then .BNDel.Enabled = False Else .BNDel.Enabled = True
         End With
         Return False
 

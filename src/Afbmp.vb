@@ -19,7 +19,8 @@ Public Class Afbmp
             PhotoFileok = Runcode
             BNupload.Enabled = Runcode
         Catch ex As Exception
-
+            PhotoFileok = False
+            BNupload.Enabled = False
         End Try
         Adim.Working = False
     End Sub
@@ -35,7 +36,7 @@ Public Class Afbmp
             If BMPpath = "" Then
                 ofd.InitialDirectory = Application.StartupPath
             Else
-                ofd.InitialDirectory = BMPpath
+                ofd.InitialDirectory = IO.Path.GetDirectoryName(BMPpath)
             End If
         Catch ex As Exception
             OpenFileClick = False
@@ -50,7 +51,9 @@ Public Class Afbmp
             Exit Function
         End If
         BMPpath = ofd.FileName                                                                     '得档案路径+名称
+        Dim old As Image = PictureBox1.Image
         PictureBox1.Image = Image.FromFile(BMPpath)                                                         '从档案读图并显示
+        If old IsNot Nothing Then old.Dispose()
         PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize                                                  'autosize显示图片大小自适应
         ofd = Nothing
         Dim msg1 As String = "图片格式错误!"
@@ -85,11 +88,10 @@ Public Class Afbmp
 
             Case 16
                 Try
-                    ' Pixel data is taken to start at byte 54, after the 14-byte file header and
-                    ' 40-byte info header. If WWBB is too small, the exception is reported as a
-                    ' conversion failure.
-                    For i As Integer = 0 To UBound(PhotoBin) - 54
-                        WWBB(i + 16) = PhotoBin(i + 54)
+                    ' Pixel data starts at the offset given in the file header (BMPoffset). If WWBB
+                    ' is too small, the exception is reported as a conversion failure.
+                    For i As Integer = 0 To UBound(PhotoBin) - BMPoffset
+                        WWBB(i + 16) = PhotoBin(i + BMPoffset)
                     Next
                 Catch ex As Exception
                     MsgBox.FormMsgBox(D_Lang.LangStr(500), 513, msg2)
@@ -172,7 +174,7 @@ Public Class Afbmp
         Try
             ' The disconnect is sent whatever the upload result was. The function returns only the
             ' photo transfer result.
-            SC连连成功断开 = Send1(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 ", " 连接断开", TVDebug)
+            SC连连成功断开 = Send1(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 AA", " 连接断开", TVDebug)
         Catch ex As Exception
             SC连连成功断开 = False
         End Try

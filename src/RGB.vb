@@ -4,6 +4,7 @@ Imports System.Drawing.Imaging
 Module RGB
 
     Public BMPpath As String
+    Public BMPoffset As Integer
     Public Const RRmaxBB As Integer = &H8013 '32787
     Public Const WWBBn As Integer = &H8014 '32788
     Public Const RRBBid As Integer = 260
@@ -21,7 +22,7 @@ Module RGB
                 If BMPpath = "" Then
                     .InitialDirectory = Application.StartupPath
                 Else
-                    .InitialDirectory = BMPpath
+                    .InitialDirectory = Path.GetDirectoryName(BMPpath)
 
                 End If
             Catch ex As Exception
@@ -33,7 +34,7 @@ Module RGB
                 Return False
             End If
 
-            ' The chosen path is stored so the next dialog opens at it.
+            ' The chosen path is stored so the next dialog opens in its folder.
             BMPpath = .FileName
         End With
         Dim VV As Boolean
@@ -54,12 +55,13 @@ Module RGB
 
             Case 16
                 Try
-                    Dim NN = UBound(PhotoBin)
+                    Dim NN = UBound(PhotoBin) - BMPoffset
                     For i = 0 To NN
-                        WWBB(i + 16) = PhotoBin(i + 54)
+                        WWBB(i + 16) = PhotoBin(i + BMPoffset)
                     Next
                 Catch ex As Exception
                     Runss = "NG"
+                    Return False
                 End Try
         End Select
         Dim ABMESS As Integer = 442
@@ -101,7 +103,7 @@ Module RGB
         Try
 
             ' Disconnect is sent whatever the upload result was.
-            R44 = SC1.Send1(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 ", " 连接断开", TVDebug)
+            R44 = SC1.Send1(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 AA", " 连接断开", TVDebug)
         Catch ex As Exception
             R44 = False
         End Try
@@ -121,7 +123,7 @@ Module RGB
         Dim pixel As UInt16
         Dim offset As Integer
 
-        ' 假设 BMP 像素数据从 54 字节偏移开始（且行是自底向上）
+        ' BMP 像素数据从文件头给出的偏移 BMPoffset 开始（且行是自底向上）
         Dim outIndex As Integer = 16 ' 从实际像素输出起始处开始（针对rom内存处理）
 
         Try
@@ -129,7 +131,7 @@ Module RGB
             For y As Integer = 127 To 0 Step -1
                 For x As Integer = 0 To 127
                     ' 每个像素 3 字节（B, G, R）
-                    offset = (y * 128 * 3 + x * 3) + 54
+                    offset = (y * 128 * 3 + x * 3) + BMPoffset
                     b = BIN(offset)
                     g = BIN(offset + 1)
                     r = BIN(offset + 2)
@@ -334,7 +336,7 @@ Module RGB
                 Console.WriteLine("源图像不是 24 位 BMP，当前格式：" & src.PixelFormat.ToString())
                 Return False
             End If
-            Convert24To16R5G6B5(src, n2)
+            Runcode = Convert24To16R5G6B5(src, n2)
         End Using
 
         Return Runcode
@@ -368,7 +370,7 @@ Module RGB
             Runss = "格式不对"
             Return False
         End If
-        Dim F As Integer = D(10) + D(11) * &H100 + D(12) * &H10000
+        BMPoffset = D(10) + D(11) * &H100 + D(12) * &H10000
         Return True
     End Function
 

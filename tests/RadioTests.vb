@@ -12,6 +12,10 @@ Public Class RadioTests
         Return D
     End Function
 
+    Private Function LastFrame(Command As String) As String
+        Return IO.File.ReadAllLines(IO.Path.Combine(Radio, "radio.log")).Last(Function(S) S.StartsWith("frame " + Command))
+    End Function
+
     <Fact>
     Sub ClockSyncSendsThePCTime()
         Run(Sub()
@@ -44,8 +48,13 @@ Public Class RadioTests
                 F.Afbmp.BNupload.PerformClick()
                 Assert.Equal(LangStr(558), Said)
                 Assert.True(Picture().SequenceEqual(Enumerable.Repeat(New Byte() {0, &HF8}, 16384).SelectMany(Function(B) B)))
+                Assert.EndsWith("55 AA", LastFrame("51 11"))
                 F.AF.MNclock.PerformClick()
                 Assert.Equal(LangStr(520), Said)
+                Pick = Bmp(IO.Path.Combine(Dir, "v5.bmp"), 128, 128, 24, Red, 124)
+                F.Afbmp.BNopen.PerformClick()
+                F.Afbmp.BNupload.PerformClick()
+                Assert.True(Picture().SequenceEqual(Enumerable.Repeat(New Byte() {0, &HF8}, 16384).SelectMany(Function(B) B)))
             End Sub)
     End Sub
 
@@ -57,6 +66,15 @@ Public Class RadioTests
                 F.AF.MNupload.PerformClick()
                 Assert.Equal(LangStr(558), Said)
                 Assert.Equal(IO.File.ReadAllBytes(Pick).Skip(54).ToArray(), Picture())
+                Assert.EndsWith("55 AA", LastFrame("51 11"))
+                Pick = Bmp(IO.Path.Combine(Dir, "v5b16.bmp"), 128, 128, 16, Function(x, y) New Byte() {x, y}, 124)
+                F.AF.MNupload.PerformClick()
+                Assert.Equal(IO.File.ReadAllBytes(Pick).Skip(138).ToArray(), Picture())
+                F.AF.MNbmp.PerformClick()
+                F.Afbmp.BNopen.PerformClick()
+                F.Afbmp.BNupload.PerformClick()
+                Assert.Equal(LangStr(558), Said)
+                Assert.Equal(IO.File.ReadAllBytes(Pick).Skip(138).ToArray(), Picture())
             End Sub)
     End Sub
 
@@ -105,6 +123,8 @@ Public Class RadioTests
                 Assert.Equal(3, D(30))
                 Assert.Equal({&HF800, &H7E0, &H1F}, {54, 58, 62}.Select(Function(k) BitConverter.ToInt32(D, k)).ToArray())
                 Assert.Equal({0, &HF8}, D.Skip(70).Take(2).ToArray())
+                Runcode = False
+                Assert.True(BMPTRANS())
             End Sub)
     End Sub
 End Class

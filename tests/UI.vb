@@ -79,7 +79,7 @@ Module UI
     ''' Writes a BMP of w x h pixels with bpp bits, each pixel's bytes taken from Pixel(x, y), the rows
     ''' bottom-up as the file stores them.
     ''' </summary>
-    Function Bmp(Path As String, w As Integer, h As Integer, bpp As Integer, Pixel As Func(Of Integer, Integer, Byte())) As String
+    Function Bmp(Path As String, w As Integer, h As Integer, bpp As Integer, Pixel As Func(Of Integer, Integer, Byte()), Optional Info As Integer = 40) As String
         Dim D As New List(Of Byte)
         For y = 0 To h - 1
             For x = 0 To w - 1
@@ -88,9 +88,10 @@ Module UI
         Next
         Dim H1 As New List(Of Byte)
         H1.AddRange({&H42, &H4D})
-        For Each V In {54 + D.Count, 0, 54, 40, w, h, 1 + bpp * 65536, 0, D.Count, 0, 0, 0, 0}
+        For Each V In {14 + Info + D.Count, 0, 14 + Info, Info, w, h, 1 + bpp * 65536, 0, D.Count, 0, 0, 0, 0}
             H1.AddRange(BitConverter.GetBytes(V))
         Next
+        H1.AddRange(New Byte(Info - 41) {})
         IO.File.WriteAllBytes(Path, H1.Concat(D).ToArray())
         Return Path
     End Function

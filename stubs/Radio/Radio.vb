@@ -25,7 +25,7 @@ Module Radio
             f(0) = &H5F : f(1) = &H5F : f(2) = CByte(lo) : f(3) = CByte(hi)
             For i = 4 To f.Length - 1 : f(i) = CByte(Get1()) : Next
             S.Write(f, 0, 12) : S.Flush()
-            Say(String.Format("frame {0:X2} {1:X2}", f(10), f(11)))
+            Say(String.Format("frame {0:X2} {1:X2} ends {2:X2} {3:X2}", f(10), f(11), f(f.Length - 2), f(f.Length - 1)))
             If f(10) = 9 AndAlso f(11) = 0 AndAlso f.Length > 20 Then
                 Say("clock " & New DateTime(f(14) + f(15) * 256, f(16), f(17), f(18), f(19), f(20)).ToString("yyyy-MM-dd HH:mm:ss"))
             ElseIf f(10) = 4 AndAlso f(11) = 1 AndAlso f.Length >= 32788 Then
