@@ -140,7 +140,7 @@ Public Class Afbmp
         Dim SC连连成功断开 As Boolean
         If ComOpenDS("", True) = False Then
             pp1 = UCase(AF.SerialPort1.PortName)
-            MsgBox1.FormMsgBox1(D_Lang.LangStr(500), js, pp1 & " " & D_Lang.LangStr(529))
+            MsgBox.FormMsgBox(D_Lang.LangStr(500), js, pp1 & " " & D_Lang.LangStr(529))
             Return False
         End If
         '5F 5F 8F 00 00 26 00 23 02 00 50 11 CheckSum
@@ -156,7 +156,7 @@ Public Class Afbmp
             Working = False
             Z_Disp.DSTFF(TVDebug, True, "连接建立请求消息= False", 0)
             pp1 = UCase(AF.SerialPort1.PortName)
-            MsgBox1.FormMsgBox1(D_Lang.LangStr(500), js, pp1 & D_Lang.LangStr(529))
+            MsgBox.FormMsgBox(D_Lang.LangStr(500), js, pp1 & D_Lang.LangStr(529))
             Return False
         End If
         Z_Disp.DSTFF(TVDebug, True, "连接建立", 0)
@@ -165,7 +165,7 @@ Public Class Afbmp
         PG.Value = 0                                                                            '当前进度位置
         Dim Cstr_id2 As String = "5F 5F 0D 00 00 26 00 23 02 00 54 11 01 00 00 FF FF 55 AA" ';拷图结束消
         Try
-            xcode = Sendphoto(WWBB, 1000, 3000, 19, Cstr_id2, "ID BB", False, 1000)
+            xcode = SendW(WWBB, 1000, 3000, 19, Cstr_id2, "ID BB", False, 1000)
         Catch ex As Exception
             xcode = False
         End Try
@@ -174,7 +174,7 @@ Public Class Afbmp
         Try
             ' The disconnect is sent whatever the upload result was. The function returns only the
             ' photo transfer result.
-            SC连连成功断开 = Send1(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 AA", " 连接断开", TVDebug)
+            SC连连成功断开 = Send22A(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 AA", " 连接断开", TVDebug)
         Catch ex As Exception
             SC连连成功断开 = False
         End Try

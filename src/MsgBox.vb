@@ -9,9 +9,3 @@ Public Class MsgBox
         ShowDialog()
     End Sub
 End Class
-
-Module MsgBox1
-    Public Sub FormMsgBox1(title As String, n As Integer, text As String)
-        MsgBox.FormMsgBox(title, n, text)
-    End Sub
-End Module

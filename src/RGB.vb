@@ -69,7 +69,7 @@ Module RGB
         Dim bb As Boolean = False
         If Not ComOpenDS("", True) Then
             ERR_str = UCase(AF.SerialPort1.PortName)
-            MsgBox1.FormMsgBox1(LangStr(500), ABMESS, ERR_str & " " & LangStr(529))
+            MsgBox.FormMsgBox(LangStr(500), ABMESS, ERR_str & " " & LangStr(529))
             Return Runcode
         End If
         J = 6
@@ -87,7 +87,7 @@ Module RGB
             Working = False
             DSTFF(TVDebug, True, "连接建立请求消息= False", 0)
             ERR_str = UCase(AF.SerialPort1.PortName)
-            MsgBox1.FormMsgBox1(LangStr(500), ABMESS, ERR_str & LangStr(529))
+            MsgBox.FormMsgBox(LangStr(500), ABMESS, ERR_str & LangStr(529))
             Return Runcode
         End If
         DSTFF(TVDebug, True, "连接建立", 0)
@@ -103,7 +103,7 @@ Module RGB
         Try
 
             ' Disconnect is sent whatever the upload result was.
-            R44 = SC1.Send1(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 AA", " 连接断开", TVDebug)
+            R44 = SC1.Send22A(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 AA", " 连接断开", TVDebug)
         Catch ex As Exception
             R44 = False
         End Try

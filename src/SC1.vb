@@ -77,9 +77,6 @@ Module SC1
         Send22A = Exchange(Frame(hex, n, Nothing), wait, timeout, n, R)
         DSTFF(trace, Send22A, label, 0)
     End Function
-    Public Function Send1(SCstep As SC, wait As Integer, timeout As Integer, n As Integer, hex As String, label As String, trace As Boolean) As Boolean
-        Return Send22A(SCstep, wait, timeout, n, hex, label, trace)
-    End Function
     ''' <summary>
     ''' When D holds a frame (made by WW_init1) it is sent first, in blocks of block bytes, and then
     ''' the frame hex; otherwise D's bytes are sent inside the frame hex, after its bytes.
@@ -93,8 +90,5 @@ Module SC1
         End If
         SendW = Exchange(Frame(hex, n, D), wait, timeout, block, Nothing)
         DSTFF(trace, SendW, label, 0)
-    End Function
-    Public Function Sendphoto(D() As Byte, wait As Integer, timeout As Integer, n As Integer, hex As String, label As String, trace As Boolean, block As Integer) As Boolean
-        Return SendW(D, wait, timeout, n, hex, label, trace, block)
     End Function
 End Module
