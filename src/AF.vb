@@ -30,7 +30,7 @@ Public Class AF
         AFE7加密.Show()
     End Sub
     Private Sub MNclock_Click(sender As Object, e As EventArgs) Handles MNclock.Click
-        Colok同步()
+        Clock同步()
     End Sub
     Private Sub MNbmp_Click(sender As Object, e As EventArgs) Handles MNbmp.Click
         Afbmp.Show()

@@ -6,7 +6,7 @@ Module AFclock
     ''' If the port cannot be opened, an error naming the port is shown and the sub returns before
     ''' ComCloseD.
     ''' </summary>
-    Public Sub Colok同步()
+    Public Sub Clock同步()
         Dim tt As String
         Dim J As Integer
         Try

@@ -78,7 +78,7 @@ Public Class Afbmp
         ' converted to 565; 16-bit data is copied as is; any other depth is rejected.
         Select Case PhotoBin(28)
             Case 24
-                Runcode = BMP256to565(PhotoBin, WWBB)
+                Runcode = BMP24to565(PhotoBin, WWBB)
                 If Runcode = False Then
                     Runss = "格式转换失败"
                     MsgBox.FormMsgBox(D_Lang.LangStr(500), 513, msg2)
@@ -135,9 +135,9 @@ Public Class Afbmp
         Dim i1 As Integer
         Dim js As Integer = 442
         Dim xcode As Boolean
-        Dim ab8193(8192) As Byte
-        Dim SC连连成功 As Boolean = False
-        Dim SC连连成功断开 As Boolean
+        Dim RR(8192) As Byte
+        Dim SC连接成功 As Boolean = False
+        Dim SC连接成功断开 As Boolean
         If ComOpenDS("", True) = False Then
             pp1 = UCase(AF.SerialPort1.PortName)
             MsgBox.FormMsgBox(D_Lang.LangStr(500), js, pp1 & " " & D_Lang.LangStr(529))
@@ -146,13 +146,13 @@ Public Class Afbmp
         '5F 5F 8F 00 00 26 00 23 02 00 50 11 CheckSum
         For i1 = 1 To 6
             Try
-                SC连连成功 = Send22A(SC.SC连结, 30, 200, 149, "5F 5F 8F 00 00 26 00 23 02 00 50 11", "连接建立请求消息>", TVDebug, ab8193)
-                If SC连连成功 = True Then Exit For
+                SC连接成功 = Send22A(SC.SC连结, 30, 200, 149, "5F 5F 8F 00 00 26 00 23 02 00 50 11", "连接建立请求消息>", TVDebug, RR)
+                If SC连接成功 = True Then Exit For
             Catch ex As Exception
-                SC连连成功 = False
+                SC连接成功 = False
             End Try
         Next
-        If SC连连成功 = False Then
+        If SC连接成功 = False Then
             Working = False
             Z_Disp.DSTFF(TVDebug, True, "连接建立请求消息= False", 0)
             pp1 = UCase(AF.SerialPort1.PortName)
@@ -163,9 +163,9 @@ Public Class Afbmp
         ' This replaces the maximum set in the designer before the transfer starts.
         PG.Maximum = 32788                                                                      '设置进度条的最大值
         PG.Value = 0                                                                            '当前进度位置
-        Dim Cstr_id2 As String = "5F 5F 0D 00 00 26 00 23 02 00 54 11 01 00 00 FF FF 55 AA" ';拷图结束消
+        Dim 拷图结束 As String = "5F 5F 0D 00 00 26 00 23 02 00 54 11 01 00 00 FF FF 55 AA" ';拷图结束消
         Try
-            xcode = SendW(WWBB, 1000, 3000, 19, Cstr_id2, "ID BB", False, 1000)
+            xcode = SendW(WWBB, 1000, 3000, 19, 拷图结束, "ID BB", False, 1000)
         Catch ex As Exception
             xcode = False
         End Try
@@ -174,9 +174,9 @@ Public Class Afbmp
         Try
             ' The disconnect is sent whatever the upload result was. The function returns only the
             ' photo transfer result.
-            SC连连成功断开 = Send22A(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 AA", " 连接断开", TVDebug)
+            SC连接成功断开 = Send22A(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 AA", " 连接断开", TVDebug)
         Catch ex As Exception
-            SC连连成功断开 = False
+            SC连接成功断开 = False
         End Try
         Return xcode
     End Function

@@ -47,7 +47,7 @@ Module RGB
         ' the contents set by WW_init1.
         Select Case PhotoBin(28)
             Case 24
-                Runcode = BMP256to565(PhotoBin, WWBB)
+                Runcode = BMP24to565(PhotoBin, WWBB)
                 If Runcode = False Then
                     Runss = "格式转换失败"
                     Return False
@@ -91,11 +91,11 @@ Module RGB
             Return Runcode
         End If
         DSTFF(TVDebug, True, "连接建立", 0)
-        Dim usA1 As String = "5F 5F 0D 00 00 26 00 23 02 00 54 11 01 00 00 FF FF 55 AA" 'secc版 ID BB
+        Dim 拷图结束 As String = "5F 5F 0D 00 00 26 00 23 02 00 54 11 01 00 00 FF FF 55 AA" 'secc版 ID BB
 
 
         Try
-            VV = SC1.SendW(WWBB, 1000, 3000, 19, usA1, "ID BB", False, 1000)
+            VV = SC1.SendW(WWBB, 1000, 3000, 19, 拷图结束, "ID BB", False, 1000)
         Catch ex As Exception
             VV = False
         End Try
@@ -116,7 +116,7 @@ Module RGB
         End If
         Return Runcode
     End Function
-    Public Function BMP256to565(BIN() As Byte, ByRef D() As Byte) As Boolean
+    Public Function BMP24to565(BIN() As Byte, ByRef D() As Byte) As Boolean
         ' 要求：源 BMP 是 128x128、24位无压缩
         Dim r, g, b As Byte
         Dim r5, g6, b5 As UInt16

@@ -107,10 +107,10 @@ Public Class RadioTests
         Dim D() As Byte = Nothing
         FileToPhotoBin(Bmp(IO.Path.Combine(Dir, "g.bmp"), 128, 128, 24, Function(x, y) If(y = 0, New Byte() {255, 0, 0}, New Byte() {128, 255, 128})), D)
         Dim W(WWBBn - 1) As Byte
-        Assert.True(BMP256to565(D, W))
+        Assert.True(BMP24to565(D, W))
         Assert.Equal({&HF0, &H87}, W.Skip(16).Take(2).ToArray())
         Assert.Equal({&H1F, 0}, W.Skip(16 + 127 * 256).Take(2).ToArray())
-        Assert.False(BMP256to565(New Byte(100) {}, W))
+        Assert.False(BMP24to565(New Byte(100) {}, W))
     End Sub
 
     <Fact>
