@@ -10,8 +10,6 @@ Module AFA_Setup
         With AFA
             Forminit = True
             .TT本机别名.Text = ZZ_name.DDtoUniName(WW01, 16, RadioAliasLength)
-            TT = Array_string(WW03, 0, 51)   '全复位发0的ID 0x7000281    1000001 
-            dd = WW03(16)
 
             ' The ID is stored as packed decimal, low byte first, in WW03(16..19); see 本机IDset for
             ' the layout.
@@ -39,7 +37,6 @@ Module AFA_Setup
             dd = DCheck(WW03, 41, 1, 12, 1)   '远程监听持续时间  1-12
             .CB远程监听持续时间.SelectedIndex = dd - 1
 
-            IdNum = D4int(WW03, 44)
             TT = HEXss(WW03(47)) + HEXss(WW03(46)) + HEXss(WW03(45)) + HEXss(WW03(44))
             IdNum = Val(TT)
             If IdNum < 1 Then IdNum = 1

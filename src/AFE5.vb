@@ -4,8 +4,6 @@ Module AFE5_Setup接收组
     ''' grid of unused entries, then sets the buttons. Returns Runcode.
     ''' </summary>
     Public Function AFE5setup(建列表 As Boolean, 列号 As Integer) As Boolean
-        Dim Y As Integer
-
         With AFE5接收组
             If 建列表 Then ZZ.DGV更新(.DGV, E5Namebuf, E5num, "", 1, E5DGV, E5P)
 

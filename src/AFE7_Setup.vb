@@ -24,20 +24,16 @@ Module AFE7_Setup
     ''' controls are always enabled.
     ''' </summary>
     Public Function AFE7setup(ByRef J As Integer) As Boolean
-        Dim TT As String
         Dim M As Integer
         Dim Y As Boolean
         Dim dgvno As Integer
-        Dim AA1 As Integer
 
         If J = -1 Then J = 0   '2019-3-13
         Y = True
 
-        AA1 = WW02(140)
         ' Byte 140 of WW02 is set to &H43 every time this page is filled.
         WW02(140) = &H43
         Forminit = True
-        AA1 = 0
         With AFE7加密
             Forminit = True
             .CK语音加密.Checked = Y

@@ -55,7 +55,6 @@ Public Class Afbmp
         PictureBox1.Image = Image.FromFile(BMPpath)                                                         '从档案读图并显示
         If old IsNot Nothing Then old.Dispose()
         PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize                                                  'autosize显示图片大小自适应
-        ofd = Nothing
         Dim msg1 As String = "图片格式错误!"
         Dim msg2 As String = "图片格式转换失败!"
         If LangCode = 1 Then
@@ -137,7 +136,6 @@ Public Class Afbmp
         Dim xcode As Boolean
         Dim RR(8192) As Byte
         Dim SC连接成功 As Boolean = False
-        Dim SC连接成功断开 As Boolean
         If ComOpenDS("", True) = False Then
             pp1 = UCase(AF.SerialPort1.PortName)
             MsgBox.FormMsgBox(D_Lang.LangStr(500), js, pp1 & " " & D_Lang.LangStr(529))
@@ -174,9 +172,8 @@ Public Class Afbmp
         Try
             ' The disconnect is sent whatever the upload result was. The function returns only the
             ' photo transfer result.
-            SC连接成功断开 = Send22A(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 AA", " 连接断开", TVDebug)
+            Send22A(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 AA", " 连接断开", TVDebug)
         Catch ex As Exception
-            SC连接成功断开 = False
         End Try
         Return xcode
     End Function

@@ -39,7 +39,6 @@ Module RGB
         End With
         Dim VV As Boolean
         Dim ERR_str
-        Dim J As Integer
         Runcode = FileToPhotoBin(BMPpath, PhotoBin)
         If Runcode = False Then Return False
         Form初始化.WW_init1(WWBB, RRBBid, OPTBB + 14, OPTBB + 2)
@@ -72,9 +71,8 @@ Module RGB
             MsgBox.FormMsgBox(LangStr(500), ABMESS, ERR_str & " " & LangStr(529))
             Return Runcode
         End If
-        J = 6
         ' The connection request is tried up to 6 times, and an exception counts as a failed try.
-        For k As Integer = 1 To J
+        For k As Integer = 1 To 6
             Try
                 bb = SC1.Send22A(SC.SC连结, 30, 200, 149, "5F 5F 8F 00 00 26 00 23 02 00 50 11", "连接建立请求消息>", TVDebug, RR)
                 If bb Then Exit For
@@ -99,13 +97,11 @@ Module RGB
         Catch ex As Exception
             VV = False
         End Try
-        Dim R44 As Boolean
         Try
 
             ' Disconnect is sent whatever the upload result was.
-            R44 = SC1.Send22A(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 AA", " 连接断开", TVDebug)
+            SC1.Send22A(SC.SC断开, 10, 500, 20, "5F 5F 0D 00 00 26 00 23 02 00 51 11 01 00 00 FF FF 55 AA", " 连接断开", TVDebug)
         Catch ex As Exception
-            R44 = False
         End Try
         ' The upload result is only reported here; the function returns Runcode, the file and
         ' conversion result.
@@ -343,21 +339,12 @@ Module RGB
     End Function
 
     Public Function FileToPhotoBin(ByVal PH As String, ByRef D() As Byte) As Boolean
-        Dim x() As Byte
-        With AF.OFD
-            Try
-                x = My.Computer.FileSystem.ReadAllBytes(PH)
-                ReDim D(UBound(x))
-                For i = 0 To UBound(x)
-                    D(i) = x(i)
-                Next
-
-            Catch ex As Exception
-                Runss = "ReadAllBytes fail"
-                Return False
-            End Try
-
-        End With
+        Try
+            D = My.Computer.FileSystem.ReadAllBytes(PH)
+        Catch ex As Exception
+            Runss = "ReadAllBytes fail"
+            Return False
+        End Try
         Dim NG As Boolean = False
         If Not (D(0) = &H42) Then NG = True
         If Not (D(1) = &H4D) Then NG = True

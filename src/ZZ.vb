@@ -12,15 +12,6 @@ Module ZZ
     Public Function HEXss(b As Byte) As String
         Return b.ToString("X2")
     End Function
-    Public Function Array_string(buffer() As Byte, start As Integer, n As Integer) As String
-        Return BitConverter.ToString(buffer, start, n).Replace("-", " ")
-    End Function
-    ''' <summary>
-    ''' The 4-byte value at index, low byte first.
-    ''' </summary>
-    Public Function D4int(buffer() As Byte, index As Integer) As Integer
-        Return BitConverter.ToInt32(buffer, index)
-    End Function
     ''' <summary>
     ''' Stores a 16-bit value at index, low byte first.
     ''' </summary>
