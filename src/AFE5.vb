@@ -8,7 +8,7 @@ Module AFE5_Setup接收组
             If 建列表 Then ZZ.DGV更新(.DGV, E5Namebuf, E5num, "", 1, E5DGV, E5P)
 
             更新DGME5(E5P(列号), E5M, E5Mn, E5UU, .DGVM, E4Namebuf, E4P, E5Mp)
-            更新DGUE5(AFE5接收组.DGVU, E4Namebuf, E4num, E5UU, E5UP, E4P)
+            更新DGUE5(.DGVU, E4Namebuf, E4num, E5UU, E5UP, E4P)
 
             BN控件状态更新(16)
             If E5num = 1 Or .DGVM.Rows.Count = 1 Then .BNMove.Enabled = False

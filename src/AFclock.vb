@@ -1,7 +1,4 @@
 Module AFclock
-#Disable Warning BC42105 ' 函数中的所有路径并非都返回值
-#Disable Warning BC42106 ' 函数“D_Lang.LangStr()”中的某些路径并非全都返回值
-#Disable Warning BC42353 ' 函数“DCHD_READ”中的某些路径并非全都返回值,因此 函数可能返回 Nothing。
     ''' <summary>
     ''' If the port cannot be opened, an error naming the port is shown and the sub returns before
     ''' ComCloseD.
@@ -47,7 +44,4 @@ Module AFclock
         ComCloseD(True)
 
     End Sub
-#Enable Warning BC42105 ' 函数中的所有路径并非都返回值
-#Enable Warning BC42106 ' 函数“D_Lang.LangStr()”中的某些路径并非全都返回值
-#Enable Warning BC42353 ' 函数“DCHD_READ”中的某些路径并非全都返回值,因此 函数可能返回 Nothing。
 End Module

@@ -72,7 +72,7 @@ Public Class Afbmp
             OpenFileClick = False
             Exit Function
         End If
-        WW_init1(WWBB, &H104, &H800E, &H8002)
+        WW_init1(WWBB, RRBBid, OPTBB + 14, OPTBB + 2)
         ' Byte 28 is the low byte of the BMP header's bits-per-pixel field. 24-bit images are
         ' converted to 565; 16-bit data is copied as is; any other depth is rejected.
         Select Case PhotoBin(28)
@@ -159,7 +159,7 @@ Public Class Afbmp
         End If
         Z_Disp.DSTFF(TVDebug, True, "连接建立", 0)
         ' This replaces the maximum set in the designer before the transfer starts.
-        PG.Maximum = 32788                                                                      '设置进度条的最大值
+        PG.Maximum = WWBBn                                                                      '设置进度条的最大值
         PG.Value = 0                                                                            '当前进度位置
         Dim 拷图结束 As String = "5F 5F 0D 00 00 26 00 23 02 00 54 11 01 00 00 FF FF 55 AA" ';拷图结束消
         Try

@@ -133,11 +133,11 @@ Module RGB
                     r = BIN(offset + 2)
 
                     ' 缩放 RGB 到 5/6/5 位深
-                    r5 = CUShort((r * 31 + 127) \ 255)
+                    r5 = (r * 31 + 127) \ 255
                     ' The rounding terms give nearest-value scaling with full range: 255 becomes
                     ' 31 or 63, 128 becomes 16, and 0 stays 0.
-                    g6 = CUShort((g * 63 + 31) \ 255)
-                    b5 = CUShort((b * 31 + 127) \ 255)
+                    g6 = (g * 63 + 31) \ 255
+                    b5 = (b * 31 + 127) \ 255
 
                     ' 组合成 16 位 565 格式（按一般格式：R5 G6 B5 顺序）
                     pixel = (r5 << 11) Or (g6 << 5) Or b5
@@ -237,7 +237,7 @@ Module RGB
             infoHdr.biGreenMask = greenMask
             infoHdr.biBlueMask = blueMask
 
-            For bb = 0 To 32767
+            For bb = 0 To OPTBB - 1
                 BootBmp(bb) = 0
             Next
             ' 打开文件写流
@@ -271,9 +271,9 @@ Module RGB
                             Dim gv As Byte = Marshal.ReadByte(srcRowPtr + 1)   ' G
                             Dim rv As Byte = Marshal.ReadByte(srcRowPtr + 2)   ' R
 
-                            Dim r5 As UInt16 = (CUShort(rv) * 31 + 127) \ 255
-                            Dim g6 As UInt16 = (CUShort(gv) * 63 + 31) \ 255
-                            Dim b5 As UInt16 = (CUShort(bv) * 31 + 127) \ 255
+                            Dim r5 As UInt16 = (rv * 31 + 127) \ 255
+                            Dim g6 As UInt16 = (gv * 63 + 31) \ 255
+                            Dim b5 As UInt16 = (bv * 31 + 127) \ 255
 
                             ' R R R R R G G G G G G B B B B B
                             Dim packed As UInt16 = ((r5 << 11) Or (g6 << 5) Or b5)
